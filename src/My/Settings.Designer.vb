@@ -47,8 +47,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=|DataDirectory|\bin\Debug\MasterProDB.mdb"& _ 
-            ";Persist Security Info=True;User ID=Admin")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=|DataDirectory|MasterProDB.db")>  _
         Public ReadOnly Property MasterProDBConnectionString() As String
             Get
                 Return CType(Me("MasterProDBConnectionString"),String)
