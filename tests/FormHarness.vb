@@ -8,18 +8,35 @@ Imports Mono.Data.Sqlite
 ' shipped script, with the modal boxes that the code opens answered.
 Friend Module FormHarness
 
-    Sub RunSta(ByVal body As Action)
-        Dim failure As Exception = Nothing
+    Private ReadOnly work As New System.Collections.Concurrent.BlockingCollection(Of Action)
+    Private ReadOnly formThread As Thread = StartFormThread()
+
+    ' Every test's forms run on this one STA thread: Mono's WinForms posts the completion of an
+    ' asynchronous download to the thread that first used its synchronization context.
+    Private Function StartFormThread() As Thread
         Dim worker As New Thread(Sub()
-                                     Try
-                                         body()
-                                     Catch ex As Exception
-                                         failure = ex
-                                     End Try
+                                     For Each item As Action In work.GetConsumingEnumerable()
+                                         item()
+                                     Next
                                  End Sub)
+        worker.IsBackground = True
         worker.SetApartmentState(ApartmentState.STA)
         worker.Start()
-        If Not worker.Join(TimeSpan.FromSeconds(90)) Then Throw New TimeoutException("the form's thread did not end")
+        Return worker
+    End Function
+
+    Sub RunSta(ByVal body As Action)
+        Dim failure As Exception = Nothing
+        Dim finished As New ManualResetEventSlim
+        work.Add(Sub()
+                     Try
+                         body()
+                     Catch ex As Exception
+                         failure = ex
+                     End Try
+                     finished.Set()
+                 End Sub)
+        If Not finished.Wait(TimeSpan.FromSeconds(90)) Then Throw New TimeoutException("the form's thread did not end")
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
@@ -90,6 +107,7 @@ Friend Module FormHarness
         view.Panel1.Enabled = False
         SetField(view, "contSearch", True)
         SetField(view, "intialRecord", 0)
+        SyneTix.formview.pagesource = ""
         view.getHtml1("http://whitepages.anywho.com/results.php?ReportType=34&qf=" & firstName & "&qi=0&qk=10&qn=" &
                       lastName & "&qs=" & GetField(view, "State1"))
     End Sub
