@@ -1425,7 +1425,7 @@ Public Class formview
         objSheet = CType(objBook.Worksheets.Item(1), _
                Microsoft.Office.Interop.Excel.Worksheet)
 
-        data1 = Clipboard.GetDataObject()
+        data1 = If(Clipboard.GetDataObject(), New DataObject)
 
         If Clipboard.ContainsText() Then
             dataType = 1
