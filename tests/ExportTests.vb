@@ -5,10 +5,7 @@ Public Class ExportTests
     Private Shared Function FilledForm() As SyneTix.formview
         FreshDatabase()
         Dim view = OpenMainForm()
-        Dim dt As DataTable = GetField(view, "dt")
-        dt.Columns.Add("NAME", GetType(String))
-        dt.Columns.Add("ADDRESS", GetType(String))
-        dt.Columns.Add("PHONE", GetType(String))
+        Dim dt As DataTable = Grid(view)
         dt.Rows.Add("Daniel Hollis", "14 Birch Lane,Springfield, IL 62704", "2175550101")
         dt.Rows.Add("Ada Hollis", "12 Fern Street,Springfield, IL 62702", "2175550121")
         view.DataGridView1.DataSource = dt
@@ -31,7 +28,7 @@ Public Class ExportTests
         RunSta(Sub()
                    Using answers As New Answerer
                        Dim view = FilledForm()
-                       Dim saved = Function() answers.Seen.Where(Function(s) s = "Export to Csv file Successfully!").Count()
+                       Dim saved = Function() answers.Count(Function(s) s = "Export to Csv file Successfully!")
                        Assert.Equal({"Name,Address1,Address2,ZipCode,Phone,",
                                      "Daniel Hollis,14 Birch Lane,Springfield, IL 62704,2175550101",
                                      "Ada Hollis,12 Fern Street,Springfield, IL 62702,2175550121"},
@@ -53,7 +50,7 @@ Public Class ExportTests
                    Using answers As New Answerer
                        Dim view = FilledForm()
                        ' ThreadProc is done when releaseObject has shown its box for the sheet, the book and Excel.
-                       Dim released = Function() answers.Seen.Where(Function(s) s.StartsWith("Exception Occured while releasing object")).Count()
+                       Dim released = Function() answers.Count(Function(s) s.StartsWith("Exception Occured while releasing object"))
                        Assert.Equal({"Name" & vbTab & "Address" & vbTab & "Phone",
                                      "Daniel Hollis" & vbTab & "14 Birch Lane,Springfield, IL 62704" & vbTab & "2175550101",
                                      "Ada Hollis" & vbTab & "12 Fern Street,Springfield, IL 62702" & vbTab & "2175550121"},

@@ -95,12 +95,7 @@ Friend Module FormHarness
         view.txtLname.Text = lastName
         SetField(view, "enableSearch", True)
         SetField(view, "perI", perI)
-        Dim dt As DataTable = GetField(view, "dt")
-        If dt.Columns.Count = 0 Then
-            dt.Columns.Add("NAME", GetType(String))
-            dt.Columns.Add("ADDRESS", GetType(String))
-            dt.Columns.Add("PHONE", GetType(String))
-        End If
+        Grid(view)
         SetField(view, "checkNumeric", view.cbPhoneNumeric.Checked)
         SetField(view, "State1", If(view.cbState.SelectedValue = "O", "", view.cbState.SelectedValue.ToString()))
         view.GroupBox1.Enabled = False
@@ -111,6 +106,17 @@ Friend Module FormHarness
         view.getHtml1("http://whitepages.anywho.com/results.php?ReportType=34&qf=" & firstName & "&qi=0&qk=10&qn=" &
                       lastName & "&qs=" & GetField(view, "State1"))
     End Sub
+
+    ' The grid's table, with the columns btnSearch_Click gives it when it has none.
+    Function Grid(ByVal view As SyneTix.formview) As DataTable
+        Dim dt As DataTable = GetField(view, "dt")
+        If dt.Columns.Count = 0 Then
+            dt.Columns.Add("NAME", GetType(String))
+            dt.Columns.Add("ADDRESS", GetType(String))
+            dt.Columns.Add("PHONE", GetType(String))
+        End If
+        Return dt
+    End Function
 
     Function Rows(ByVal view As SyneTix.formview) As List(Of String())
         Dim dt As DataTable = GetField(view, "dt")
@@ -149,8 +155,12 @@ Friend Class Answerer
     End Sub
 
     Function Saw(ByVal text As String) As Boolean
+        Return Count(Function(s) s.Contains(text)) > 0
+    End Function
+
+    Function Count(ByVal match As Func(Of String, Boolean)) As Integer
         SyncLock Seen
-            Return Seen.Any(Function(s) s.Contains(text))
+            Return Enumerable.Count(Seen, match)
         End SyncLock
     End Function
 
