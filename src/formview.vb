@@ -686,12 +686,12 @@ Public Class formview
                     Dim addr As String
                     addr = Replace(Mid(pagesource, address2 + 5, address1 - address2 - 5), "<br>", ",")
 
-                    Dim name1 As Integer = InStr(pagesource, ("<div class=""listingInfo"), CompareMethod.Binary)
+                    Dim name1 As Integer = InStrRev(pagesource, "<div class=""listingInfo", pos, CompareMethod.Binary)
                     Dim name2 As Integer = InStrRev(pagesource, "</a>", name1, CompareMethod.Binary)
                     Dim name3 As Integer = InStrRev(pagesource, ">", name2, CompareMethod.Binary)
                     name = Mid(pagesource, name3 + 1, name2 - name3 - 1)
                     If (name.Trim() = "Search Tips") Then
-                        name2 = InStrRev(pagesource, "<span class=""singleName", -1, CompareMethod.Binary)
+                        name2 = InStrRev(pagesource, "<span class=""singleName", pos, CompareMethod.Binary)
                         name2 = name2 + 25
                         name3 = InStrRev(pagesource, "</span>", name2 + 25, CompareMethod.Binary)
                         name = Mid(pagesource, name2, name3 - name2)

@@ -37,6 +37,21 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub EachRowTakesTheNameOfItsOwnListing()
+        RunSta(Sub()
+                   Using answers As New Answerer
+                       Dim view = Search("Hollis")
+                       Assert.True(PumpUntil(Done(view)))
+                       Dim found = Rows(view)
+                       Assert.Equal(14, found.Count)
+                       Assert.Equal({"Ada Hollis", "12 Fern Street,Springfield, IL 62702", "(217) 555-0121"}, found(12))
+                       Assert.Equal("Grace Hollis", found(13)(0))
+                       view.Dispose()
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub NoDuplicatePhoneDropsARepeatedPhoneAndPhoneOnlyNumericKeepsTheDigits()
         RunSta(Sub()
                    Using answers As New Answerer
