@@ -1453,7 +1453,11 @@ Public Class formview
             Clipboard.SetDataObject(data1)
 
             .Range("A1").Select()
-            .Name = getTitle((SaveFileDialog1.FileName))
+            Try
+                .Name = getTitle((SaveFileDialog1.FileName))
+            Catch ex As Exception
+                ' Excel refuses a title that is no valid sheet name; the sheet keeps its own.
+            End Try
 
             .Columns.AutoFit()
 

@@ -1,7 +1,8 @@
 ' Stand-in for Microsoft Excel's interop library (Microsoft.Office.Interop.Excel), which needs Excel
 ' and COM and can't be had here. It holds only what formview.ThreadProc calls: a workbook of one
 ' sheet whose Paste takes the clipboard's text (tab between cells, a new line between rows) and whose
-' SaveAs writes those rows to the file, tab-separated.
+' SaveAs writes those rows to the file, tab-separated. Like Excel, a sheet refuses a name that is empty,
+' over 31 characters long or holds one of : \ / ? * [ ].
 Imports System
 Imports System.Collections.Generic
 Imports System.IO
@@ -55,7 +56,19 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Worksheet
+        Private sheetName As String
+
         Public Property Name As String
+            Get
+                Return sheetName
+            End Get
+            Set(ByVal value As String)
+                If value = "" OrElse value.Length > 31 OrElse value.IndexOfAny(":\/?*[]".ToCharArray()) >= 0 Then
+                    Throw New System.Runtime.InteropServices.COMException("The sheet name is not valid: " & value)
+                End If
+                sheetName = value
+            End Set
+        End Property
         Public ReadOnly Property Rows As New List(Of String())
         Public ReadOnly Property Columns As New Range
 
