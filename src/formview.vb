@@ -622,6 +622,9 @@ Public Class formview
 
             End With
             contSearch = False
+            enableSearch = False
+            GroupBox1.Enabled = True
+            Panel1.Enabled = True
         End If
 
 
@@ -965,7 +968,7 @@ Public Class formview
                 End If
 
 
-            Else
+            ElseIf btnPause.Text = "PAUSE" Then
                 With status
 
                     .BorderSides = ToolStripStatusLabelBorderSides.All
