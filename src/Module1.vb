@@ -326,7 +326,7 @@ Module Module1
             Dim enc As System.Text.Encoding = System.Text.Encoding.UTF8
             Decrypt = enc.GetString(objstream.ToArray())
         Catch ex As Exception
-            Decrypt = ex.Message
+            Throw
         End Try
     End Function
 
