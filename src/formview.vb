@@ -1409,11 +1409,11 @@ Public Class formview
     Public Sub ThreadProc()
 
         Dim dataType As Integer = 0
-        Dim data As System.IO.Stream
-        Dim data1 As Object
-        Dim data2 As System.Collections.Specialized.StringCollection
-        Dim data3 As System.Drawing.Image
-        Dim data4 As String
+        Dim clipboardAudio As System.IO.Stream
+        Dim clipboardData As Object
+        Dim clipboardFiles As System.Collections.Specialized.StringCollection
+        Dim clipboardImage As System.Drawing.Image
+        Dim clipboardText As String
 
 
         Dim opt As Object
@@ -1428,22 +1428,22 @@ Public Class formview
         objSheet = CType(objBook.Worksheets.Item(1), _
                Microsoft.Office.Interop.Excel.Worksheet)
 
-        data1 = If(Clipboard.GetDataObject(), New DataObject)
+        clipboardData = If(Clipboard.GetDataObject(), New DataObject)
 
         If Clipboard.ContainsText() Then
             dataType = 1
-            data4 = Clipboard.GetText
+            clipboardText = Clipboard.GetText
         ElseIf Clipboard.ContainsImage Then
             dataType = 2
-            data3 = Clipboard.GetImage
+            clipboardImage = Clipboard.GetImage
 
         ElseIf Clipboard.ContainsAudio Then
             dataType = 3
-            data = Clipboard.GetAudioStream()
+            clipboardAudio = Clipboard.GetAudioStream()
 
         ElseIf Clipboard.ContainsFileDropList Then
             dataType = 4
-            data2 = Clipboard.GetFileDropList()
+            clipboardFiles = Clipboard.GetFileDropList()
 
         End If
         Clipboard.SetText(globCont)
@@ -1453,7 +1453,7 @@ Public Class formview
 
             .Paste()
 
-            Clipboard.SetDataObject(data1)
+            Clipboard.SetDataObject(clipboardData)
 
             .Range("A1").Select()
             Try
@@ -1470,13 +1470,13 @@ Public Class formview
         Select Case dataType
 
             Case 1
-                Clipboard.SetText(data4)
+                Clipboard.SetText(clipboardText)
             Case 2
-                Clipboard.SetImage(data3)
+                Clipboard.SetImage(clipboardImage)
             Case 3
-                Clipboard.SetAudio(data)
+                Clipboard.SetAudio(clipboardAudio)
             Case 4
-                Clipboard.SetFileDropList(data2)
+                Clipboard.SetFileDropList(clipboardFiles)
 
             Case Else
 
