@@ -1457,7 +1457,7 @@ Public Class formview
 
             .Range("A1").Select()
             Try
-                .Name = getTitle((SaveFileDialog1.FileName))
+                .Name = getTitle(SaveFileDialog1.FileName)
             Catch ex As Exception
                 ' Excel refuses a title that is no valid sheet name; the sheet keeps its own.
             End Try
@@ -1509,9 +1509,7 @@ Public Class formview
         Dim startRange As Long = InStrRev(fileName, "\", -1, CompareMethod.Binary)
 
 
-        Dim title As String = Microsoft.VisualBasic.Mid(fileName, startRange + 1, endRange - startRange - 1)
-
-        Return title
+        Return Microsoft.VisualBasic.Mid(fileName, startRange + 1, endRange - startRange - 1)
 
     End Function
 
