@@ -1232,7 +1232,7 @@ Public Class formview
             Dim checkCountry As Integer
 
 
-            checkCountry = IIf(CStr(txtCountryCode.Text) = "", 0, 1)
+            checkCountry = IIf(txtCountryCode.Text = "", 0, 1)
 
 
             If (rbIndex1.Checked = True) Then
@@ -1245,10 +1245,7 @@ Public Class formview
 
                     getExcelPathRegistry(SaveFileDialog1.FileName)
 
-                    Dim filename As String = ""
-
                     Dim content As String = ""
-                    filename = SaveFileDialog1.FileName
 
 
                     content &= "Name" & vbTab
@@ -1274,11 +1271,11 @@ Public Class formview
                         End If
                         For cl = 0 To DataGridView1.Columns.Count - 1
 
-                            Dim tFields As DataGridViewCell = DataGridView1.Item(cl, rw)
+                            Dim cell As DataGridViewCell = DataGridView1.Item(cl, rw)
 
                             content += IIf(cl = DataGridView1.Columns.Count - 1 And checkCountry = 1, txtCountryCode.Text & vbTab, "")
 
-                            content += tFields.Value + _
+                            content += cell.Value + _
                             IIf(cl < (DataGridView1.Columns.Count - 1), vbTab, _
                             IIf(rw < DataGridView1.Rows.Count, vbNewLine, ""))
 
@@ -1327,10 +1324,10 @@ Public Class formview
                         BackgroundWorker1.ReportProgress(rw)
                     End If
                     For cl = 0 To DataGridView1.Columns.Count - 1
-                        Dim tFields As DataGridViewCell = DataGridView1.Item(cl, rw)
+                        Dim cell As DataGridViewCell = DataGridView1.Item(cl, rw)
                         content += IIf(cl = (DataGridView1.Columns.Count - 1) And checkCountry = 1, txtCountryCode.Text & ",", "")
 
-                        content += tFields.Value + IIf(cl < (DataGridView1.Columns.Count - 1), ",", IIf(rw < DataGridView1.Rows.Count, vbNewLine, ""))
+                        content += cell.Value + IIf(cl < (DataGridView1.Columns.Count - 1), ",", IIf(rw < DataGridView1.Rows.Count, vbNewLine, ""))
 
                     Next
 
@@ -1389,15 +1386,15 @@ Public Class formview
 
         End With
 
-        Dim sender1 As String = ""
+        Dim fileType As String = ""
         If rbIndex1.Checked = True Then
-            sender1 = "Excel"
+            fileType = "Excel"
         Else
-            sender1 = "Csv"
+            fileType = "Csv"
         End If
 
 
-        MsgBox("Export to " & sender1 & " file Successfully!")
+        MsgBox("Export to " & fileType & " file Successfully!")
         ExportProgressBar1.Minimum = 0
         ExportProgressBar1.Value = 0
         ExportProgressBar1.Visible = False
