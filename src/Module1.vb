@@ -227,16 +227,13 @@ Module Module1
         End Try
     End Sub
 
-    Function getExcelPathRegistry(ByVal path As String) As String
+    Function setExcelPathRegistry(ByVal path As String) As String
 
         Dim registryval As String
-        Dim ret_val As Integer
         registryval = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\" + Application.ProductName + "\excel", "e", Nothing)
 
         If registryval Is Nothing Or registryval = "" Then
-            Dim subkey As String
-            subkey = "excel"
-            My.Computer.Registry.CurrentUser.CreateSubKey(subkey)
+            My.Computer.Registry.CurrentUser.CreateSubKey("excel")
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\" + Application.ProductName + "\excel", "e", path)
 
         Else
@@ -246,16 +243,13 @@ Module Module1
 
     End Function
 
-    Function getCsvPathRegistry(ByVal path As String) As String
+    Function setCsvPathRegistry(ByVal path As String) As String
 
         Dim registryval As String
-        Dim ret_val As Integer
         registryval = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\" + Application.ProductName + "\csv", "c", Nothing)
 
         If registryval Is Nothing Or registryval = "" Then
-            Dim subkey As String
-            subkey = "csv"
-            My.Computer.Registry.CurrentUser.CreateSubKey(subkey)
+            My.Computer.Registry.CurrentUser.CreateSubKey("csv")
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\" + Application.ProductName + "\csv", "c", path)
 
         Else

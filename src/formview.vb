@@ -1243,7 +1243,7 @@ Public Class formview
 
                 Else
 
-                    getExcelPathRegistry(SaveFileDialog1.FileName)
+                    setExcelPathRegistry(SaveFileDialog1.FileName)
 
                     Dim content As String = ""
 
@@ -1343,7 +1343,7 @@ Public Class formview
 
                 write.Close()
                 write.Dispose()
-                getCsvPathRegistry(SaveFileDialog1.FileName)
+                setCsvPathRegistry(SaveFileDialog1.FileName)
             End If
 
         Catch ex As Exception
