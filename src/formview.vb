@@ -648,11 +648,11 @@ Public Class formview
 
     End Sub
 
-    Private Sub getData1(ByVal pagesource As String, ByVal recLimit As Integer, ByVal checkPhoneNumeric As Boolean)
+    Private Sub getData(ByVal pagesource As String, ByVal recLimit As Integer, ByVal checkPhoneNumeric As Boolean)
 
         Try
             Dim address As String = ""
-            Dim Location As Integer
+            Dim phoneEnd As Integer
 
             Dim Phone As String
 
@@ -665,9 +665,9 @@ Public Class formview
             Dim pos As Integer
 
 
-            pos = InStr(pagesource, ("<div class=""phone"), CompareMethod.Binary)
+            pos = InStr(pagesource, "<div class=""phone", CompareMethod.Binary)
 
-            Dim boolCheck As Boolean
+            Dim isNewPhone As Boolean
 
             While (pos > 0 And contSearch = True)
 
@@ -680,14 +680,14 @@ Public Class formview
 
 
                     pos = pos + 19
-                    Location = InStr(pos, pagesource, "</div>", CompareMethod.Binary)
-                    Phone = Mid(pagesource, pos, Location - pos)
+                    phoneEnd = InStr(pos, pagesource, "</div>", CompareMethod.Binary)
+                    Phone = Mid(pagesource, pos, phoneEnd - pos)
 
 
-                    Dim address1 As Integer = InStrRev(pagesource, "</div>", pos - 19, CompareMethod.Binary)
-                    Dim address2 As Integer = InStrRev(pagesource, "<div>", address1 - 5, CompareMethod.Binary)
+                    Dim addressEnd As Integer = InStrRev(pagesource, "</div>", pos - 19, CompareMethod.Binary)
+                    Dim addressStart As Integer = InStrRev(pagesource, "<div>", addressEnd - 5, CompareMethod.Binary)
                     Dim addr As String
-                    addr = Replace(Mid(pagesource, address2 + 5, address1 - address2 - 5), "<br>", ",")
+                    addr = Replace(Mid(pagesource, addressStart + 5, addressEnd - addressStart - 5), "<br>", ",")
 
                     Dim name1 As Integer = InStrRev(pagesource, "<div class=""listingInfo", pos, CompareMethod.Binary)
                     Dim name2 As Integer = InStrRev(pagesource, "</a>", name1, CompareMethod.Binary)
@@ -702,9 +702,9 @@ Public Class formview
 
                     If cbDuplicateRecord.Checked = True Then
 
-                        boolCheck = InStr(duplicatePhoneNo, Phone, CompareMethod.Binary) = 0
+                        isNewPhone = InStr(duplicatePhoneNo, Phone, CompareMethod.Binary) = 0
 
-                        If boolCheck Then
+                        If isNewPhone Then
 
                             dr1 = dt.NewRow()
 
@@ -778,7 +778,7 @@ Public Class formview
                 End If
 
 
-                pos = InStr(pos, pagesource, ("<div class=""phone"), CompareMethod.Binary)
+                pos = InStr(pos, pagesource, "<div class=""phone", CompareMethod.Binary)
             End While
 
             checkPos = pos
@@ -855,7 +855,7 @@ Public Class formview
 
                 If Not (pagesource = String.Empty) Then
 
-                    getData1(pagesource, MAXREC, checkNumeric)
+                    getData(pagesource, MAXREC, checkNumeric)
 
 
                     For i As Integer = 0 To DataGridView1.Columns.Count - 1

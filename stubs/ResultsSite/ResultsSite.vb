@@ -2,7 +2,7 @@
 ' which can't be had here. The program reaches it as its HTTP proxy (http_proxy), so the URLs in
 ' the code stay as they are. Each answer is worked out from the query (qf first name, qn last name,
 ' qs state, qi offset, qk page size) and the made-up listings in listings.txt, in the page layout
-' that formview.getData1 and Timer1_Tick read.
+' that formview.getData and Timer1_Tick read.
 Imports System.Collections.Generic
 Imports System.IO
 Imports System.Net
