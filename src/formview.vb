@@ -109,7 +109,6 @@ Public Class formview
         Try
 
 
-            Dim stateSet As New DataSet
             clickExit = False
 
             txtFname.Focus()
@@ -472,10 +471,7 @@ Public Class formview
             _client.Dispose()
             _downloading = False
 
-            Dim data As Byte()
-            data = e.Result
-
-            pagesource = System.Text.Encoding.ASCII.GetString(data)
+            pagesource = System.Text.Encoding.ASCII.GetString(e.Result)
 
         Catch ex As Exception
             With Me.status
