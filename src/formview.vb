@@ -29,7 +29,7 @@ Public Class formview
 
     Dim addRec As Boolean = False  ' add button we are using to addrecord to the existing one..
 
-    Dim intialRecord As Integer
+    Dim initialRecord As Integer
 
     Dim duplicatePhoneNo As String = ""
 
@@ -309,10 +309,10 @@ Public Class formview
 
 
                                 prevpageurl = url
-                                intialRecord = 0
+                                initialRecord = 0
 
 
-                                ToolStripStatusLabel1.Text = intialRecord.ToString & " of " +
+                                ToolStripStatusLabel1.Text = initialRecord.ToString & " of " +
                                                           IIf(maxRecord = True, recNo.ToString, "100")
 
                                 If addRec = True Then
@@ -538,8 +538,8 @@ Public Class formview
     End Function
 
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
-        Dim confrim As DialogResult = MsgBox("Do you want to Exit?", MsgBoxStyle.YesNo, "Confirm Exit")
-        If (confrim = Windows.Forms.DialogResult.Yes) Then
+        Dim confirm As DialogResult = MsgBox("Do you want to Exit?", MsgBoxStyle.YesNo, "Confirm Exit")
+        If (confirm = Windows.Forms.DialogResult.Yes) Then
             clickExit = True
 
 
@@ -718,9 +718,9 @@ Public Class formview
                             DataGridView1.DataSource = dt
                             DataGridView1.Refresh()
 
-                            intialRecord += 1
+                            initialRecord += 1
 
-                            ToolStripStatusLabel1.Text = "Filtered Record: " & intialRecord.ToString & " of " +
+                            ToolStripStatusLabel1.Text = "Filtered Record: " & initialRecord.ToString & " of " +
                                                          IIf(maxRecord = True, recNo.ToString, "100")
                             lblActualRecord.Text = "Actual Records: " & counter.ToString
 
@@ -750,10 +750,10 @@ Public Class formview
                         DataGridView1.DataSource = dt
                         DataGridView1.Refresh()
 
-                        intialRecord += 1
+                        initialRecord += 1
 
                         lblActualRecord.Text = ""
-                        ToolStripStatusLabel1.Text = intialRecord.ToString & " of " +
+                        ToolStripStatusLabel1.Text = initialRecord.ToString & " of " +
                                                      IIf(maxRecord = True, recNo.ToString, "100")
 
 
@@ -1510,8 +1510,8 @@ Public Class formview
 
         If clickExit = False Then
 
-            Dim confrim As DialogResult = MsgBox("Do you want to Exit?", MsgBoxStyle.YesNo, "Confirm Exit")
-            If (confrim = Windows.Forms.DialogResult.Yes) Then
+            Dim confirm As DialogResult = MsgBox("Do you want to Exit?", MsgBoxStyle.YesNo, "Confirm Exit")
+            If (confirm = Windows.Forms.DialogResult.Yes) Then
                 cs.update("StartTable", "running" & "=" & runningValue.ToString & " where ID=1")
                 e.Cancel = False
             Else

@@ -101,7 +101,7 @@ Friend Module FormHarness
         view.GroupBox1.Enabled = False
         view.Panel1.Enabled = False
         SetField(view, "contSearch", True)
-        SetField(view, "intialRecord", 0)
+        SetField(view, "initialRecord", 0)
         SyneTix.formview.pagesource = ""
         view.getHtml1("http://whitepages.anywho.com/results.php?ReportType=34&qf=" & firstName & "&qi=0&qk=10&qn=" &
                       lastName & "&qs=" & GetField(view, "State1"))
