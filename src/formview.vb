@@ -51,7 +51,7 @@ Public Class formview
     Public Shared city As String
     Public Shared record As String
 
-    Dim State1 As String
+    Dim stateCode As String
 
     Dim temp As Boolean = False
 
@@ -207,8 +207,8 @@ Public Class formview
 
                         addRec = perI > 0
                         If addRec = True Then
-                            Dim addRecs As Boolean = MsgBox("Append to current data?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No
-                            If addRecs Then
+                            Dim cleanRecs As Boolean = MsgBox("Append to current data?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No
+                            If cleanRecs Then
                                 cleanRecords()
                             End If
                         End If
@@ -283,9 +283,9 @@ Public Class formview
 
                             If check = 1 Then
                                 If (cbState.SelectedValue = "O") Then
-                                    State1 = ""
+                                    stateCode = ""
                                 Else
-                                    State1 = cbState.SelectedValue.ToString()
+                                    stateCode = cbState.SelectedValue.ToString()
 
 
                                 End If
@@ -305,7 +305,7 @@ Public Class formview
 
                                 url = "http://whitepages.anywho.com/results.php?ReportType=34" & _
                                         "&qf=" & Replace(txtFname.Text.Trim, " ", "+") & "&qi=0" & _
-                                        "&qk=10" & "&qn=" & txtLname.Text.Trim + "&qs=" & State1 & ""
+                                        "&qk=10" & "&qn=" & txtLname.Text.Trim + "&qs=" & stateCode & ""
 
 
                                 prevpageurl = url
@@ -876,7 +876,7 @@ Public Class formview
 
                                     nextpageurl = "http://whitepages.anywho.com/results.php?ReportType=34" & _
                                                                 "&qf=" & Replace(txtFname.Text.Trim, " ", "+") & "&qi=" & limit.ToString & _
-                                                                "&qk=10" & "&qn=" & txtLname.Text.Trim + "&qs=" & State1 & ""
+                                                                "&qk=10" & "&qn=" & txtLname.Text.Trim + "&qs=" & stateCode & ""
 
                                     pagesource = ""
                                     getHtml1(nextpageurl)

@@ -97,14 +97,14 @@ Friend Module FormHarness
         SetField(view, "perI", perI)
         Grid(view)
         SetField(view, "checkNumeric", view.cbPhoneNumeric.Checked)
-        SetField(view, "State1", If(view.cbState.SelectedValue = "O", "", view.cbState.SelectedValue.ToString()))
+        SetField(view, "stateCode", If(view.cbState.SelectedValue = "O", "", view.cbState.SelectedValue.ToString()))
         view.GroupBox1.Enabled = False
         view.Panel1.Enabled = False
         SetField(view, "contSearch", True)
         SetField(view, "initialRecord", 0)
         SyneTix.formview.pagesource = ""
         view.getHtml1("http://whitepages.anywho.com/results.php?ReportType=34&qf=" & firstName & "&qi=0&qk=10&qn=" &
-                      lastName & "&qs=" & GetField(view, "State1"))
+                      lastName & "&qs=" & GetField(view, "stateCode"))
     End Sub
 
     ' The grid's table, with the columns btnSearch_Click gives it when it has none.
