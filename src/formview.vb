@@ -565,18 +565,18 @@ Public Class formview
         Try
 
             If cbDuplicateRecord.Checked Then
-                Dim str As New ArrayList
+                Dim phones As New ArrayList
                 Dim i As Integer
                 Dim j As Integer
                 For i = 0 To DataGridView1.Rows.Count - 1
-                    Dim rng As String = DataGridView1.Item(2, i).Value.ToString()
-                    str.Add(rng)
+                    Dim phone As String = DataGridView1.Item(2, i).Value.ToString()
+                    phones.Add(phone)
                 Next
 
-                Dim size As Integer = str.Count
+                Dim size As Integer = phones.Count
                 For j = size - 1 To 1 Step -1
-                    If str(j).ToString() = str(j - 1).ToString() Then
-                        str.RemoveAt(j)
+                    If phones(j).ToString() = phones(j - 1).ToString() Then
+                        phones.RemoveAt(j)
                         DataGridView1.Rows.RemoveAt(j)
                     End If
                 Next
